@@ -84,7 +84,7 @@ namespace SerialCommAX {
                             // Init again.
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                ReleaseConnectionPoint();
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -146,7 +146,7 @@ namespace SerialCommAX {
                             m_ConnectionPoint.Unadvise(rcw.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                ReleaseConnectionPoint();
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -161,6 +161,30 @@ namespace SerialCommAX {
             }
         }
  
+        event __cComm_ErrorEventHandler __cComm_Event.Error
+        {
+            add { add_Error(value); }
+            remove { remove_Error(value); }
+        }
+
+        event __cComm_CommEventEventHandler __cComm_Event.CommEvent
+        {
+            add { add_CommEvent(value); }
+            remove { remove_CommEvent(value); }
+        }
+
+        /// <summary>
+        /// Only a COM object's wrapper can be released; a connection point that is a managed
+        /// object (a server in this process) is left to the garbage collector.
+        /// </summary>
+        private void ReleaseConnectionPoint()
+        {
+            if (Marshal.IsComObject(m_ConnectionPoint))
+            {
+                Marshal.ReleaseComObject(m_ConnectionPoint);
+            }
+        }
+
         /// <summary>
         /// Throws InvalidCastException when obj does not implement IConnectionPointContainer.
         /// </summary>
@@ -174,8 +198,42 @@ namespace SerialCommAX {
         /// </summary>
         public void Dispose()
         {
-            Finalize();
+            Cleanup();
             GC.SuppressFinalize(this);
+        }
+
+        /// <summary>
+        /// Under the lock, unadvises every sink's cookie and releases the connection point; a
+        /// finalizer must not throw, so a failure is swallowed.
+        /// </summary>
+        ~__cComm_EventProvider()
+        {
+            Cleanup();
+        }
+
+        private void Cleanup()
+        {
+            try
+            {
+                Monitor.Enter(this);
+                if (m_ConnectionPoint != null)
+                {
+                    foreach (__cComm_SinkHelper rcw in m_aEventSinkHelpers)
+                    {
+                        m_ConnectionPoint.Unadvise(rcw.m_dwCookie);
+                    }
+                    ReleaseConnectionPoint();
+                    m_ConnectionPoint = null;
+                    m_aEventSinkHelpers = null;
+                }
+            }
+            catch (Exception)
+            {
+            }
+            finally
+            {
+                Monitor.Exit(this);
+            }
         }
     }
 }

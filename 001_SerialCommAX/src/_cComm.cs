@@ -7,6 +7,11 @@ namespace SerialCommAX{
     [ComImport] [GuidAttribute("BBE1E1D0-2C54-463B-8EEC-CD7130F31A6D")] [TypeLibTypeAttribute(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)] 
     public interface _cComm {
      /// <summary>
+     /// The line that LineGetDevDetails, LineGetDevDetailsTypes and LineGetDevDetailsProps describe.
+     /// </summary>
+     [DispId(1745027073)] int LineIndex { [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1745027073)] get; [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1745027073)] set; }
+     [DispId(1745027072)] short Port { [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1745027072)] set; }
+     /// <summary>
      /// Returns the text for a telephony error number.
      /// </summary>
      [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809352)] [return: MarshalAs(UnmanagedType.BStr)] string GetTapiStrError([In] int lErrorNumber);

@@ -11,6 +11,10 @@ namespace SerialCommAX{
      /// Every member below has to keep the same DispId and marshalling as its twin in _cComm, or a
      /// call through the class reaches a different method than a call through the interface.
      /// </summary>
+     [DispId(1745027073)] public virtual extern int LineIndex { [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1745027073)] get; [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1745027073)] set; }
+     [DispId(1745027072)] public virtual extern short Port { [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1745027072)] set; }
+     public virtual extern event __cComm_ErrorEventHandler Error;
+     public virtual extern event __cComm_CommEventEventHandler CommEvent;
      [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809352)] [return: MarshalAs(UnmanagedType.BStr)] public virtual extern string GetTapiStrError([In] int lErrorNumber);
      [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809353)] [return: MarshalAs(UnmanagedType.BStr)] public virtual extern string GetCountryCode();
      [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809354)] [return: MarshalAs(UnmanagedType.BStr)] public virtual extern string GetCityCode();
