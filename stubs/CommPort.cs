@@ -86,7 +86,8 @@ namespace SerialCommAX.Stubs
 
         /// <summary>
         /// Puts the device in raw mode with reads that return after a tenth of a second, and
-        /// applies the settings; false when stty refuses them.
+        /// applies the settings; false when stty refuses them (a pseudo-terminal takes only 8
+        /// data bits without parity).
         /// </summary>
         public bool Apply(string sttyArgs)
         {

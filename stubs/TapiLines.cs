@@ -8,7 +8,7 @@ namespace SerialCommAX.Stubs
 {
     /// <summary>
     /// Stand-in for TAPI, which this machine does not have: the line devices and the location come
-    /// from tapi-lines.txt beside this assembly, and TAPI's dialogs are plain modal windows.
+    /// from tapi-lines.txt beside the program, and TAPI's dialogs are plain modal windows.
     /// </summary>
     public class TapiLines
     {
@@ -19,7 +19,7 @@ namespace SerialCommAX.Stubs
         public static TapiLines Load()
         {
             TapiLines tapi = new TapiLines();
-            string file = Path.Combine(Path.GetDirectoryName(typeof(TapiLines).Assembly.Location), "tapi-lines.txt");
+            string file = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "tapi-lines.txt");
             foreach (string text in File.ReadAllLines(file))
             {
                 string[] f = text.Split(';');
