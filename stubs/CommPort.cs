@@ -28,8 +28,8 @@ namespace SerialCommAX.Stubs
         volatile bool stopping;
 
         /// <summary>
-        /// Opens the device and starts the reader, which hands each piece of received text to
-        /// the callback and keeps it for Read.
+        /// Opens the device for reading and for writing; the reader that Start starts hands each
+        /// piece of received text to the callback and keeps it for Read.
         /// </summary>
         public CommPort(string path, Action<string> received)
         {
