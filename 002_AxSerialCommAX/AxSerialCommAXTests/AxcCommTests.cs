@@ -48,8 +48,12 @@ namespace AxSerialCommAX.Tests
 
         public void Dispose()
         {
+            if (modem != null)
+            {
+                comm.CommClose();
+                modem.Dispose();
+            }
             form.Dispose();
-            if (modem != null) modem.Dispose();
         }
 
         [Fact]
