@@ -209,10 +209,11 @@ namespace SerialCommAX.Stubs
             return 0;
         }
 
-        public int CommRead(string strData, int lngSize)
+        public int CommRead(ref string strData, int lngSize)
         {
             if (port == null) return CommError(ERROR_INVALID_HANDLE);
-            return port.Read(lngSize).Length;
+            strData = port.Read(lngSize);
+            return strData.Length;
         }
 
         public int CommWrite(string strData)
@@ -234,10 +235,11 @@ namespace SerialCommAX.Stubs
             return 0;
         }
 
-        public int CommGetError(string strMessage)
+        public int CommGetError(ref string strMessage)
         {
             int error = lastCommError;
             lastCommError = 0;
+            strMessage = GetSystemMessage(error);
             return error;
         }
 

@@ -42,16 +42,16 @@ namespace SerialCommAX{
      [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809376)] int CommClose();
      [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809377)] int CommFlush();
      /// <summary>
-     /// strData is marked In only, so any text the component reads into it does not reach the
+     /// strData is passed by ref, so the text the component reads into it comes back to the
      /// managed caller.
      /// </summary>
-     [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809378)] int CommRead([In, MarshalAs(UnmanagedType.BStr)] string strData, [In] int lngSize);
+     [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809378)] int CommRead([Out, In, MarshalAs(UnmanagedType.BStr)] ref string strData, [In] int lngSize);
      [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809379)] int CommWrite([In, MarshalAs(UnmanagedType.BStr)] string strData);
      [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809380)] int CommGetLine([In] short intLine, [In] bool blnState);
      [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809381)] int CommSetLine([In] short intLine, [In] bool blnState);
      /// <summary>
-     /// strMessage is marked In only, just as in CommRead, so nothing written to it comes back.
+     /// strMessage is passed by ref, just as in CommRead, so the text written to it comes back.
      /// </summary>
-     [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809382)] int CommGetError([In, MarshalAs(UnmanagedType.BStr)] string strMessage);
+     [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809382)] int CommGetError([Out, In, MarshalAs(UnmanagedType.BStr)] ref string strMessage);
     }
 }

@@ -36,12 +36,12 @@ namespace SerialCommAX{
      [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809376)] public virtual extern int CommClose();
      [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809377)] public virtual extern int CommFlush();
      /// <summary>
-     /// strData is In only here as well, so data read into it is not returned to the caller.
+     /// strData is passed by ref here as well, so data read into it is returned to the caller.
      /// </summary>
-     [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809378)] public virtual extern int CommRead([In, MarshalAs(UnmanagedType.BStr)] string strData, [In] int lngSize);
+     [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809378)] public virtual extern int CommRead([Out, In, MarshalAs(UnmanagedType.BStr)] ref string strData, [In] int lngSize);
      [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809379)] public virtual extern int CommWrite([In, MarshalAs(UnmanagedType.BStr)] string strData);
      [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809380)] public virtual extern int CommGetLine([In] short intLine, [In] bool blnState);
      [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809381)] public virtual extern int CommSetLine([In] short intLine, [In] bool blnState);
-     [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809382)] public virtual extern int CommGetError([In, MarshalAs(UnmanagedType.BStr)] string strMessage);
+     [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] [DispId(1610809382)] public virtual extern int CommGetError([Out, In, MarshalAs(UnmanagedType.BStr)] ref string strMessage);
     }
 }

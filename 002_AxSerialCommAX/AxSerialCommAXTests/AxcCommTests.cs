@@ -85,8 +85,9 @@ namespace AxSerialCommAX.Tests
             Assert.Equal(ERROR_INVALID_PARAMETER, comm.CommSet("baud=9600 parity=X"));
             Assert.Equal(ERROR_INVALID_PARAMETER, error.lErrNumber);
             Assert.Equal(comm.GetSystemMessage(ERROR_INVALID_PARAMETER), error.sErrMessage);
-            Assert.Equal(ERROR_INVALID_PARAMETER, comm.CommGetError(""));
-            Assert.Equal(0, comm.CommGetError(""));
+            string message = "";
+            Assert.Equal(ERROR_INVALID_PARAMETER, comm.CommGetError(ref message));
+            Assert.Equal(0, comm.CommGetError(ref message));
             Assert.Equal(0, comm.CommSet("baud=19200 parity=N data=8 stop=2"));
         }
 
@@ -95,12 +96,15 @@ namespace AxSerialCommAX.Tests
         {
             Opened();
             SendAndWaitForOK();
-            Assert.Equal(2, comm.CommRead("", 2));
-            Assert.Equal(received.Length - 2, comm.CommRead("", 100));
-            Assert.Equal(0, comm.CommRead("", 100));
+            string data = "";
+            Assert.Equal(2, comm.CommRead(ref data, 2));
+            Assert.Equal(received.Substring(0, 2), data);
+            Assert.Equal(received.Length - 2, comm.CommRead(ref data, 100));
+            Assert.Equal(received.Substring(2), data);
+            Assert.Equal(0, comm.CommRead(ref data, 100));
             SendAndWaitForOK();
             Assert.Equal(0, comm.CommFlush());
-            Assert.Equal(0, comm.CommRead("", 100));
+            Assert.Equal(0, comm.CommRead(ref data, 100));
         }
 
         [Fact]

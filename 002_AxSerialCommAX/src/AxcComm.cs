@@ -277,13 +277,13 @@ namespace AxSerialCommAX
 			return retVal;
 		}
 		
-		public virtual int CommRead(string strData, int lngSize)
+		public virtual int CommRead(ref string strData, int lngSize)
 		{
 			if (ocx == null)
 			{
 				throw new AxHost.InvalidActiveXStateException("CommRead", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int retVal = ocx.CommRead(strData, lngSize);
+			int retVal = ocx.CommRead(ref strData, lngSize);
 			return retVal;
 		}		
  
@@ -317,13 +317,13 @@ namespace AxSerialCommAX
 			return retVal;
 		}
 
-		public virtual int CommGetError(string strMessage)
+		public virtual int CommGetError(ref string strMessage)
 		{
 			if (ocx == null)
 			{
 				throw new AxHost.InvalidActiveXStateException("CommGetError", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int retVal = ocx.CommGetError(strMessage);
+			int retVal = ocx.CommGetError(ref strMessage);
 			return retVal;
 		}		
  
