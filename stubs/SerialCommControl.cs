@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
+using System.IO;
 using System.Linq;
 using System.Runtime.InteropServices;
 using System.Runtime.InteropServices.ComTypes;
@@ -22,6 +23,7 @@ namespace SerialCommAX.Stubs
         const int ERROR_FILE_NOT_FOUND = 2;
         const int ERROR_ACCESS_DENIED = 5;
         const int ERROR_INVALID_HANDLE = 6;
+        const int ERROR_WRITE_FAULT = 29;
         const int ERROR_INVALID_PARAMETER = 87;
         const int ERROR_INVALID_NAME = 123;
 
@@ -219,7 +221,14 @@ namespace SerialCommAX.Stubs
         public int CommWrite(string strData)
         {
             if (port == null) return CommError(ERROR_INVALID_HANDLE);
-            return port.Write(strData);
+            try
+            {
+                return port.Write(strData);
+            }
+            catch (IOException)
+            {
+                return CommError(ERROR_WRITE_FAULT);
+            }
         }
 
         public int CommGetLine(short intLine, bool blnState)

@@ -15,6 +15,7 @@ Friend Class frmMain
         ReturnCode = cComm1.CommWrite(sMsg)
 
         If ReturnCode <> SdataLen Then
+            MsgBox("The command was not sent.")
         End If
     End Sub
 
