@@ -21,12 +21,10 @@ namespace SerialCommAX {
         /// </summary>
         private void Init()
         {
-            IConnectionPoint tmpConnectionPoint = null;
             // The byte array gives the interface id of the event source; it has to match the id on
             // __cComm or FindConnectionPoint finds nothing.
-            var tmp0AE9F8B9_EFE0_40BF_A185_3E51181D67D5 = new Guid(new byte[] { 44,82,132,206,189,33,50,64,190,13,17,217,72,204,151,136 });
-            m_ConnectionPointContainer.FindConnectionPoint(ref tmp0AE9F8B9_EFE0_40BF_A185_3E51181D67D5,out tmpConnectionPoint);
-            m_ConnectionPoint = tmpConnectionPoint as IConnectionPoint;
+            var eventInterfaceId = new Guid(new byte[] { 44,82,132,206,189,33,50,64,190,13,17,217,72,204,151,136 });
+            m_ConnectionPointContainer.FindConnectionPoint(ref eventInterfaceId,out m_ConnectionPoint);
             m_aEventSinkHelpers =  new ArrayList();
         }
  
