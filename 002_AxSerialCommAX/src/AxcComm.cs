@@ -86,8 +86,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("GetTapiStrError", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			string retVal = ocx.GetTapiStrError(lErrorNumber);
-			return retVal;
+			return ocx.GetTapiStrError(lErrorNumber);
 		}		
  
 		public virtual string GetCountryCode()
@@ -96,8 +95,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("GetCountryCode", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			string retVal = ocx.GetCountryCode();
-			return retVal;
+			return ocx.GetCountryCode();
 		}
 		
 		public virtual string GetCityCode()
@@ -106,8 +104,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("GetCityCode", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			string retVal = ocx.GetCityCode();
-			return retVal;
+			return ocx.GetCityCode();
 		}		
  
 		/// <summary>
@@ -126,8 +123,7 @@ namespace AxSerialCommAX
             // GetMethod throws AmbiguousMatchException if the interface ever declares a second
             // method named Init.
             System.Reflection.MethodInfo m = t.GetMethod("Init");
-            int retVal = (int)m.Invoke(ocx, paramsArray);
-			return retVal;
+            return (int)m.Invoke(ocx, paramsArray);
 		}
 		
         public virtual int Init(string sKey)
@@ -136,8 +132,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("Init", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int retVal = ocx.Init(sKey);
-			return retVal;
+			return ocx.Init(sKey);
 		}	
 
 		public virtual int DeInit()
@@ -146,8 +141,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("DeInit", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int retVal = ocx.DeInit();
-			return retVal;
+			return ocx.DeInit();
 		}		
  
 		public virtual int NumOfLines()
@@ -156,8 +150,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("NumOfLines", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int retVal = ocx.NumOfLines();
-			return retVal;
+			return ocx.NumOfLines();
 		}
 		
 		public virtual string LineTranslateDialog()
@@ -166,8 +159,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("LineTranslateDialog", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			string retVal = ocx.LineTranslateDialog();
-			return retVal;
+			return ocx.LineTranslateDialog();
 		}		
  
 		public virtual int LineConfigDialog(int lineIndex)
@@ -176,8 +168,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("LineConfigDialog", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int retVal = ocx.LineConfigDialog(lineIndex);
-			return retVal;
+			return ocx.LineConfigDialog(lineIndex);
 		}
 		
 		/// <summary>
@@ -190,8 +181,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("LineGetDevDetailsTypes", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int retVal = ocx.LineGetDevDetailsTypes(ref mediaUnknown, ref mediaInteractivevoice, ref mediaAutomatedvoice, ref mediaDatamodem, ref mediaG3fax, ref tapiCapability);
-			return retVal;
+			return ocx.LineGetDevDetailsTypes(ref mediaUnknown, ref mediaInteractivevoice, ref mediaAutomatedvoice, ref mediaDatamodem, ref mediaG3fax, ref tapiCapability);
 		}		
 
 		public virtual int LineGetDevDetailsProps(ref string deviceName, ref int maxRate, ref bool voice, ref bool monitorDigits, ref bool generateDigits)
@@ -200,8 +190,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("LineGetDevDetailsProps", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int retVal = ocx.LineGetDevDetailsProps(ref deviceName, ref maxRate, ref voice, ref monitorDigits, ref generateDigits);
-			return retVal;
+			return ocx.LineGetDevDetailsProps(ref deviceName, ref maxRate, ref voice, ref monitorDigits, ref generateDigits);
 		}		
  
 		/// <summary>
@@ -213,8 +202,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("LineGetDevDetails", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int retVal = ocx.LineGetDevDetails(ref deviceType);
-			return retVal;
+			return ocx.LineGetDevDetails(ref deviceType);
 		}
 		
 		public virtual short GetPortNumber(int lDeviceIndex)
@@ -223,8 +211,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("GetPortNumber", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			short retVal = ocx.GetPortNumber(lDeviceIndex);
-			return retVal;
+			return ocx.GetPortNumber(lDeviceIndex);
 		}		
 
 		public virtual string GetSystemMessage(int lngErrorCode)
@@ -233,8 +220,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("GetSystemMessage", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			string retVal = ocx.GetSystemMessage(lngErrorCode);
-			return retVal;
+			return ocx.GetSystemMessage(lngErrorCode);
 		}
 		
 		public virtual int CommOpen(string strPort, string strSettings)
@@ -243,8 +229,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("CommOpen", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int retVal = ocx.CommOpen(strPort, strSettings);
-			return retVal;
+			return ocx.CommOpen(strPort, strSettings);
 		}		
  
 		public virtual int CommSet(string strSetting)
@@ -253,8 +238,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("CommSet", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int retVal = ocx.CommSet(strSetting);
-			return retVal;
+			return ocx.CommSet(strSetting);
 		}
 		
 		public virtual int CommClose()
@@ -263,8 +247,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("CommClose", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int retVal = ocx.CommClose();
-			return retVal;
+			return ocx.CommClose();
 		}		
  
 		public virtual int CommFlush()
@@ -273,8 +256,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("CommFlush", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int retVal = ocx.CommFlush();
-			return retVal;
+			return ocx.CommFlush();
 		}
 		
 		public virtual int CommRead(ref string strData, int lngSize)
@@ -283,8 +265,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("CommRead", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int retVal = ocx.CommRead(ref strData, lngSize);
-			return retVal;
+			return ocx.CommRead(ref strData, lngSize);
 		}		
  
 		public virtual int CommWrite(string strData)
@@ -293,8 +274,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("CommWrite", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int retVal = ocx.CommWrite(strData);
-			return retVal;
+			return ocx.CommWrite(strData);
 		}
 		
 		public virtual int CommGetLine(short intLine, bool blnState)
@@ -303,8 +283,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("CommGetLine", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int retVal = ocx.CommGetLine(intLine, blnState);
-			return retVal;
+			return ocx.CommGetLine(intLine, blnState);
 		}		
  
 		public virtual int CommSetLine(short intLine, bool blnState)
@@ -313,8 +292,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("CommSetLine", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int retVal = ocx.CommSetLine(intLine, blnState);
-			return retVal;
+			return ocx.CommSetLine(intLine, blnState);
 		}
 
 		public virtual int CommGetError(ref string strMessage)
@@ -323,8 +301,7 @@ namespace AxSerialCommAX
 			{
 				throw new AxHost.InvalidActiveXStateException("CommGetError", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			int retVal = ocx.CommGetError(ref strMessage);
-			return retVal;
+			return ocx.CommGetError(ref strMessage);
 		}		
  
  
