@@ -8,7 +8,7 @@ Friend Class frmMain
         Dim sMsg As String
 
         ' AT commands end with a carriage return.
-        sMsg = txtATCommand.Text & Chr(13)
+        sMsg = txtATCommand.Text & vbCr
         ' The length counts the carriage return, so the default "AT+VCID=1" gives 10.
         SdataLen = Len(sMsg)
 
