@@ -104,7 +104,7 @@ Friend Class frmMain
 
 
             sName = LineInfo.DeviceName
-            Combo1.Items.Add((sName))
+            Combo1.Items.Add(sName)
         Next i
         ' With no lines SelectedIndex stays -1 and the list stays empty.
         If Combo1.Items.Count > 0 Then
